@@ -37,7 +37,7 @@ Public Class MainForm
         'Add any initialization after the InitializeComponent() call.
         m_ChangeEnvironmentForm = New ChangeEnvironmentForm()
 
-        Dim fileUrls As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "urls.config")
+        Dim fileUrls As String = System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Report Admin", "urls.config")
         If (System.IO.File.Exists(fileUrls)) Then
             Dim urls() As String = System.IO.File.ReadAllLines(fileUrls)
             For Each url As String In urls
@@ -457,7 +457,7 @@ Public Class MainForm
 
         Try
 
-            Dim csv As String = "Name,File,Path,Connection,CreatedBy,CreationDate,Description,ExecutionDate,ModifiedBy,ModifiedDate,Size" & vbCrLf & ExportDataSourcesToCsv(m_TopNode.Nodes)
+            Dim csv As String = "Name,Path,Connection,CreatedBy,CreationDate,Description,ExecutionDate,ModifiedBy,ModifiedDate,Size" & vbCrLf & ExportDataSourcesToCsv(m_TopNode.Nodes)
             If (System.IO.File.Exists(saveDialog.FileName)) Then
                 System.IO.File.Delete(saveDialog.FileName)
             End If
@@ -702,7 +702,7 @@ Public Class MainForm
                         Dim doc As New System.Xml.XmlDocument
                         doc.Load(strm)
 
-                        zip.AddFileStream(catItem.Name & ".rdl", relativeDirectoryName, strm)
+                        zip.AddEntry(Path.Combine(relativeDirectoryName, catItem.Name & ".rdl"), strm.ToArray())
 
                     End If
 

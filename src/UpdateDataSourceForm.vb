@@ -2,6 +2,9 @@ Imports System.Windows.Forms
 
 Public Class UpdateDataSourceForm
     Private rs As RS2005.ReportingService2005
+    ' The node last selected. Mono clears the tree's SelectedNode when it destroys the closed
+    ' dialog's handles, so DataSourceDefinitionOrReference reads this one.
+    Private selectedNode As TreeNode
     ''' <summary>
     ''' The catalog is read once, at construction. Each folder costs one server call, so large
     ''' catalogs make the dialog slow to open.
@@ -104,7 +107,7 @@ Public Class UpdateDataSourceForm
         Get
             If Me.rbShared.Checked Then
                 Dim dsr As New RS2005.DataSourceReference
-                dsr.Reference = CType(Me.tvDataSources.SelectedNode.Tag, RS2005.CatalogItem).Path
+                dsr.Reference = CType(Me.selectedNode.Tag, RS2005.CatalogItem).Path
                 Return dsr
             End If
             Dim dsd As New RS2005.DataSourceDefinition
@@ -129,13 +132,14 @@ Public Class UpdateDataSourceForm
     End Sub
 
     Private Sub tvDataSources_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvDataSources.AfterSelect
+        Me.selectedNode = e.Node
         EvaluateOkButtonAvailability()
         Me.btnNewDatasource.Enabled = (e.Node IsNot Nothing AndAlso e.Node.Tag IsNot Nothing AndAlso CType(e.Node.Tag, RS2005.CatalogItem).Type = RS2005.ItemTypeEnum.Folder)
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' Button2, which is No, is the default, so pressing Enter does not confirm.
-        Dim dr As DialogResult = MessageBox.Show(My.Resources.ResourceManager.GetString("MsgBoxUpdateRDS"), My.Resources.ResourceManager.GetString("TitleUpdateRDS"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+        Dim dr As DialogResult = MessageBox.Display(My.Resources.ResourceManager.GetString("MsgBoxUpdateRDS"), My.Resources.ResourceManager.GetString("TitleUpdateRDS"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         If dr = Windows.Forms.DialogResult.Yes Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
