@@ -50,10 +50,6 @@ Public Class ReportServer
         serving.Start()
     End Sub
 
-    Public Sub [Stop]()
-        m_Listener.Close()
-    End Sub
-
     ''' <summary>
     ''' Usage: ReportServer.exe [port]
     ''' </summary>
