@@ -17,6 +17,30 @@ Public Class EnvironmentTests
     End Sub
 
     <Fact>
+    Public Sub ChangeEnvironmentOffersTheLoadedUrlAgainWithOkEnabled()
+        Dim url As String = StartServer()
+        Dim form As MainForm = OpenMainForm()
+        ' The URL offered at the start, as MainForm offers the last one used.
+        CType([Get](form, "m_ChangeEnvironmentForm"), ChangeEnvironmentForm).URL = url
+        For Each folder As String In {"First", "Second"}
+            Proxy(url).CreateFolder(folder, "/", Nothing)
+            Dim shownUrl As String = Nothing
+            Dim okEnabled As Boolean = False
+            Answer("ChangeEnvironmentForm", Sub(dialog)
+                                                shownUrl = Text(dialog, "cbURL")
+                                                okEnabled = CType([Get](dialog, "btnOK"), Control).Enabled
+                                                If okEnabled Then Click(dialog, "btnOK") Else dialog.DialogResult = DialogResult.Cancel
+                                            End Sub)
+            Click(form, "btnChangeEnv")
+            AssertAllAnswered()
+            Assert.Equal(url, shownUrl)
+            Assert.True(okEnabled)
+            Assert.Contains(folder, Node(form).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+        Next
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub UnreachableServerGivesErrorLoadingEnvironment()
         Dim form As MainForm = OpenMainForm()
         Dim seen As New List(Of String)

@@ -50,6 +50,8 @@ Public Module Ui
         Dim dialog As System.Windows.Forms.Form = dialogs.Last()
         If t_Answers.Count > 0 AndAlso dialog.GetType().Name = t_Answers.Peek().Key Then
             t_Answered.Add(dialog)
+            ' A closed dialog may be shown again: MainForm keeps its Change Environment dialog.
+            AddHandler dialog.FormClosed, Sub(closed, args) t_Answered.Remove(CType(closed, System.Windows.Forms.Form))
             t_Waiting = 0
             ' Run from the dialog's queue, not inside this tick, so that the ticks go on answering
             ' the dialogs that the answer itself opens.

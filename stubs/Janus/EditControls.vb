@@ -159,10 +159,14 @@ Namespace Janus.Windows.EditControls
         End Function
     End Class
 
+    ''' <summary>
+    ''' Raises TextChanged whenever its text changes, a change of selection included.
+    ''' </summary>
     Public Class UIComboBox
         Inherits ComboBox
 
         Private ReadOnly m_Items As UIComboBoxItemCollection
+        Private m_RaisedText As String = ""
 
         Public Sub New()
             m_Items = New UIComboBoxItemCollection(MyBase.Items)
@@ -173,6 +177,18 @@ Namespace Janus.Windows.EditControls
                 Return m_Items
             End Get
         End Property
+
+        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            m_RaisedText = Text
+            MyBase.OnTextChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            MyBase.OnSelectedIndexChanged(e)
+            If Text <> m_RaisedText Then
+                OnTextChanged(EventArgs.Empty)
+            End If
+        End Sub
     End Class
 
 End Namespace
