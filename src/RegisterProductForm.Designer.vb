@@ -15,7 +15,7 @@ Partial Class RegisterProductForm
         Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(9, 9)
         Me.Label1.Name = "Label1"
-        Me.Label1.Text = "Enter your serial key to register Report Admin:"
+        Me.Label1.Text = "Enter your serial key for the report catalog tool:"
         '
         'txtRegistryKey
         '
@@ -56,7 +56,7 @@ Partial Class RegisterProductForm
         Me.MinimizeBox = False
         Me.Name = "RegisterProductForm"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Register Report Admin"
+        Me.Text = "Register the report catalog tool"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

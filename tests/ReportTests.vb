@@ -2,7 +2,7 @@ Imports Ionic.Zip
 
 Public Class ReportTests
 
-    Private ReadOnly m_Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "report-admin-" & Guid.NewGuid().ToString("N"))).FullName
+    Private ReadOnly m_Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "catalog-tool-" & Guid.NewGuid().ToString("N"))).FullName
 
     ' Sales holds Monthly and Yearly, Stock holds Levels.
     Private Shared Function SalesAndStock() As SortedDictionary(Of String, Byte())

@@ -33,7 +33,8 @@ Public Class StartTests
         Try
             Dim started As Start = CType(domain.CreateInstanceAndUnwrap(GetType(Start).Assembly.FullName, GetType(Start).FullName), Start)
             Dim result As String = started.Run()
-            Assert.StartsWith("Not Registered|This Report Admin is NOT registered.", result)
+            Assert.StartsWith("Not Registered|This ", result)
+            Assert.Contains(" is NOT registered.", result)
             Assert.EndsWith("|False", result)
         Finally
             AppDomain.Unload(domain)

@@ -19,7 +19,7 @@ Public Module Ui
     Public Unexpected As New List(Of String)
 
     Private s_Port As Integer = 18090
-    Private ReadOnly s_DataHome As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "report-admin-tests-" & Guid.NewGuid().ToString("N"))).FullName
+    Private ReadOnly s_DataHome As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "catalog-tool-tests-" & Guid.NewGuid().ToString("N"))).FullName
 
     ''' <summary>
     ''' Answers the next modal dialog of the given type name, in the order the answers are given.
