@@ -255,9 +255,11 @@ Public Class MainForm
                     'Se for arquivo zip, deszipa e coloca o conteúdo nas pastas
                     If extension = ".ZIP" Then
 
-                        Dim zip As New Ionic.Zip.ZipFile(fileName)
+                        Using zip As New Ionic.Zip.ZipFile(fileName)
 
-                        ImportFromZip(zip, "", reportServerPath)
+                            ImportFromZip(zip, "", reportServerPath)
+
+                        End Using
 
                     ElseIf extension = ".RDL" Then
 
@@ -295,12 +297,13 @@ Public Class MainForm
 
         Try
             Windows.Forms.Cursor.Current = Cursors.WaitCursor
-            Dim z As New Ionic.Zip.ZipFile(saveDialog.FileName)
-            ExportFromFolders(m_TopNode.Nodes, "", z)
-            If (System.IO.File.Exists(saveDialog.FileName)) Then
-                System.IO.File.Delete(saveDialog.FileName)
-            End If
-            z.Save()
+            Using z As New Ionic.Zip.ZipFile()
+                ExportFromFolders(m_TopNode.Nodes, "", z)
+                If (System.IO.File.Exists(saveDialog.FileName)) Then
+                    System.IO.File.Delete(saveDialog.FileName)
+                End If
+                z.Save(saveDialog.FileName)
+            End Using
             MessageBox.Display("Report files were successfully exported to the selected location.", "Export Completed", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, "", False)
         Catch ex As Exception
             MessageBox.Display("Error exporting files to selected location.", "Export Failed", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, ex.Message, True)

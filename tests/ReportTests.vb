@@ -55,20 +55,29 @@ Public Class ReportTests
         Node(form, "Stock").Checked = True
         Node(form, "Stock", "Single").Checked = False
         Dim outName As String = Path.Combine(m_Folder, "out.zip")
-        AnswerFile(outName)
-        AnswerMessage(DialogResult.OK)
-        Click(form, "btnExport")
-        AssertAllAnswered()
-        Using exported As ZipFile = ZipFile.Read(outName)
-            Assert.Equal({"Sales/", "Stock/"}, exported.Entries.Where(Function(e) e.IsDirectory).Select(Function(e) e.FileName).OrderBy(Function(name) name))
-            Dim reports As New SortedDictionary(Of String, Byte())
-            For Each entry As ZipEntry In exported.Entries.Where(Function(e) Not e.IsDirectory)
-                Dim content As New MemoryStream()
-                entry.Extract(content)
-                reports.Add(entry.FileName, content.ToArray())
-            Next
-            Assert.Equal(SalesAndStock(), reports)
-        End Using
+        ' The second export goes to the file that the first one wrote, and replaces it.
+        For Each attempt As Integer In {1, 2}
+            Dim seen As New List(Of String)
+            AnswerFile(outName)
+            If attempt = 2 Then
+                ' The file dialog first asks whether to replace the file.
+                Answer("MessageBoxForm", Sub(prompt) prompt.DialogResult = DialogResult.Yes)
+            End If
+            AnswerMessage(DialogResult.OK, seen)
+            Click(form, "btnExport")
+            AssertAllAnswered()
+            Assert.StartsWith("Export Completed|", seen.Single())
+            Using exported As ZipFile = ZipFile.Read(outName)
+                Assert.Equal({"Sales/", "Stock/"}, exported.Entries.Where(Function(e) e.IsDirectory).Select(Function(e) e.FileName).OrderBy(Function(name) name))
+                Dim reports As New SortedDictionary(Of String, Byte())
+                For Each entry As ZipEntry In exported.Entries.Where(Function(e) Not e.IsDirectory)
+                    Dim content As New MemoryStream()
+                    entry.Extract(content)
+                    reports.Add(entry.FileName, content.ToArray())
+                Next
+                Assert.Equal(SalesAndStock(), reports)
+            End Using
+        Next
         form.Close()
     End Sub
 
