@@ -770,8 +770,8 @@ Public Class MainForm
                             End If
                         End If
 
-                        csv = csv & vbCrLf & catItem.Name & "," & catItem.Path.Replace(catItem.Name, "") & "," & connString & "," & catItem.CreatedBy & "," & catItem.CreationDate & "," & catItem.Description & "," & catItem.ExecutionDate & "," & _
-                              catItem.ModifiedBy & "," & catItem.ModifiedDate & "," & catItem.Size
+                        csv = csv & vbCrLf & CsvField(catItem.Name) & "," & CsvField(catItem.Path.Replace(catItem.Name, "")) & "," & CsvField(connString) & "," & CsvField(catItem.CreatedBy) & "," & catItem.CreationDate & "," & CsvField(catItem.Description) & "," & catItem.ExecutionDate & "," & _
+                              CsvField(catItem.ModifiedBy) & "," & catItem.ModifiedDate & "," & catItem.Size
 
                     End If
 
@@ -787,6 +787,14 @@ Public Class MainForm
 
         Return csv
 
+    End Function
+
+    'Quotes a CSV field that holds a comma, a quote or a line break, doubling its quotes.
+    Private Shared Function CsvField(ByVal value As String) As String
+        If value Is Nothing OrElse value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then
+            Return value
+        End If
+        Return """" & value.Replace("""", """""") & """"
     End Function
 
 #End Region

@@ -137,20 +137,31 @@ Public Class ReportTests
     Public Sub CsvListsTheCheckedReportsDataSourcesUnderTheirColumns()
         Dim url As String = Nothing
         Dim form As MainForm = LoadedForm(url)
+        ' A description with a comma and quotes, which the CSV has to quote.
+        Dim description As String = "North, ""South"""
+        Proxy(url).CreateReport("Quarterly", "/Sales", False, Rdl("Quarterly"), {New RS2005.Property With {.Name = "Description", .Value = description}})
+        ChangeEnvironment(form, url)
         Node(form, "Sales").Checked = True
         Dim csvName As String = Path.Combine(m_Folder, "sources.csv")
         AnswerFile(csvName)
         AnswerMessage(DialogResult.OK)
         Click(form, "btnCsv")
         AssertAllAnswered()
-        Dim lines As String() = File.ReadAllLines(csvName).Where(Function(line) line <> "").ToArray()
-        Dim header As String() = lines(0).Split(","c)
-        Assert.Equal(3, lines.Length)
-        For Each row As String() In lines.Skip(1).Select(Function(line) line.Split(","c))
+        Dim rows As New List(Of String())
+        Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(csvName)
+            parser.SetDelimiters(",")
+            While Not parser.EndOfData
+                rows.Add(parser.ReadFields())
+            End While
+        End Using
+        Dim header As String() = rows(0)
+        Assert.Equal(4, rows.Count)
+        For Each row As String() In rows.Skip(1)
             Assert.Equal(header.Length, row.Length)
             Assert.Equal("/Sales/", row(Array.IndexOf(header, "Path")))
             Assert.Equal("Data Source=db;Initial Catalog=" & row(Array.IndexOf(header, "Name")), row(Array.IndexOf(header, "Connection")))
         Next
+        Assert.Equal(description, rows.Single(Function(row) row(0) = "Quarterly")(Array.IndexOf(header, "Description")))
         form.Close()
     End Sub
 
