@@ -569,14 +569,14 @@ Public Class MainForm
     Private Sub BackWorkerDoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
 
         Dim loadingForm As LoadingEnvironmentDialog = New LoadingEnvironmentDialog()
-        loadingForm.Show(Me)
+        loadingForm.Show()
 
         'Tricks to force the Form be activated as a Modal form!
         loadingForm.TopMost = True
         loadingForm.TopMost = False
 
         'Verify if is loading environment
-        Do While Me.g_isLoadingEnvironment
+        Do While Threading.Volatile.Read(Me.g_isLoadingEnvironment)
 
             'Refresh the modal dialog
             loadingForm.Refresh()

@@ -42,12 +42,37 @@ Public Class EnvironmentTests
 
     <Fact>
     Public Sub UnreachableServerGivesErrorLoadingEnvironment()
+        ' A server that takes the call and drops it after a while; meanwhile the loading dialog is up.
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim loadingShown As Boolean = False
+        Dim earlier As List(Of LoadingEnvironmentDialog) = Application.OpenForms.OfType(Of LoadingEnvironmentDialog)().ToList()
+        Dim holder As New Threading.Thread(Sub()
+                                               Using client As Net.Sockets.TcpClient = listener.AcceptTcpClient()
+                                                   For wait As Integer = 1 To 40
+                                                       Threading.Thread.Sleep(50)
+                                                       loadingShown = loadingShown OrElse Application.OpenForms.OfType(Of LoadingEnvironmentDialog)().Any(Function(f) f.Visible AndAlso Not earlier.Contains(f))
+                                                   Next
+                                                   Control.CheckForIllegalCrossThreadCalls = False
+                                               End Using
+                                               listener.Stop()
+                                           End Sub)
+        holder.Start()
         Dim form As MainForm = OpenMainForm()
         Dim seen As New List(Of String)
-        AnswerEnvironment("http://localhost:1/ReportServer")
+        AnswerEnvironment("http://localhost:" & CType(listener.LocalEndpoint, Net.IPEndPoint).Port & "/ReportServer")
         AnswerMessage(DialogResult.OK, seen)
-        Click(form, "btnChangeEnv")
+        ' From the start of the load until the server drops the call, as under a debugger, a control's
+        ' handle used from another thread than its own fails.
+        AddHandler CType([Get](form, "txtURL"), Control).TextChanged, Sub(box, args) Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            Click(form, "btnChangeEnv")
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
         AssertAllAnswered()
+        holder.Join()
+        Assert.True(loadingShown)
         Dim parts As String() = seen.Single().Split("|"c)
         Assert.Equal("Error loading environment", parts(0))
         Assert.NotEqual("", parts(2))
