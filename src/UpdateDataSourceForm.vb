@@ -163,15 +163,20 @@ Public Class UpdateDataSourceForm
             If Me.tvDataSources.SelectedNode.Tag IsNot Nothing Then
                 currentFolder = CType(Me.tvDataSources.SelectedNode.Tag, RS2005.CatalogItem).Path
             End If
-            ' The False argument stops an item of the same name from being overwritten.
-            Me.rs.CreateDataSource(newDatasourceFrm.DatasourceName, currentFolder, False, datasourceDefinition, New RS2005.Property() {property1})
-            ' Only the selected folder is reloaded and pruned. The rest of the tree, loaded at
-            ' construction, keeps its empty folders.
-            Me.tvDataSources.SelectedNode.Nodes.Clear()
-            LoadReportCatalog(currentFolder, Me.tvDataSources.SelectedNode.Nodes)
-            RemovePathNodes(Me.tvDataSources.SelectedNode.Nodes)
-            Me.tvDataSources.Refresh()
+            Try
+                ' The False argument stops an item of the same name from being overwritten.
+                Me.rs.CreateDataSource(newDatasourceFrm.DatasourceName, currentFolder, False, datasourceDefinition, New RS2005.Property() {property1})
+                ' Only the selected folder is reloaded and pruned. The rest of the tree, loaded at
+                ' construction, keeps its empty folders.
+                Me.tvDataSources.SelectedNode.Nodes.Clear()
+                LoadReportCatalog(currentFolder, Me.tvDataSources.SelectedNode.Nodes)
+                RemovePathNodes(Me.tvDataSources.SelectedNode.Nodes)
+                Me.tvDataSources.Refresh()
+            Catch ex As Exception
+                MessageBox.Display("Error creating data source.", "Create Data Source Failed", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, ex.Message, True)
+            End Try
         End If
+        newDatasourceFrm.Dispose()
         Return
     End Sub
 End Class

@@ -83,21 +83,28 @@ Public Class DataSourceTests
         Dim url As String = Nothing
         Dim form As MainForm = LoadedForm(url)
         Dim shown As String = ""
+        Dim seen As New List(Of String)
         Answer("UpdateDataSourceForm", Sub(dialog)
                                            CType([Get](dialog, "tvDataSources"), TreeView).SelectedNode = DataSourceNode(dialog, "Shared")
                                            Click(dialog, "btnNewDatasource")
                                            shown = String.Join(",", DataSourceNode(dialog, "Shared").Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+                                           ' A name already in the folder: the server refuses it.
+                                           Click(dialog, "btnNewDatasource")
                                            Click(dialog, "btnCancel")
                                        End Sub)
-        Answer("NewDatasourceForm", Sub(dialog)
-                                        CType([Get](dialog, "txtName"), Control).Text = "Fresh"
-                                        CType([Get](dialog, "txtConnectionString"), Control).Text = "Data Source=fresh"
-                                        CType([Get](dialog, "txtDescription"), Control).Text = "Made by a test"
-                                        Click(dialog, "btnOK")
-                                    End Sub)
+        For Each name As String In {"Fresh", "DS"}
+            Answer("NewDatasourceForm", Sub(dialog)
+                                            CType([Get](dialog, "txtName"), Control).Text = name
+                                            CType([Get](dialog, "txtConnectionString"), Control).Text = "Data Source=fresh"
+                                            CType([Get](dialog, "txtDescription"), Control).Text = "Made by a test"
+                                            Click(dialog, "btnOK")
+                                        End Sub)
+        Next
+        AnswerMessage(DialogResult.OK, seen)
         Click(form, "btnUpdateDS")
         AssertAllAnswered()
         Assert.Equal("DS,Fresh", shown)
+        Assert.StartsWith("Create Data Source Failed|", seen.Single())
         Dim fresh As RS2005.CatalogItem = Proxy(url).ListChildren("/Shared", False).Single(Function(item) item.Name = "Fresh")
         Assert.Equal(RS2005.ItemTypeEnum.DataSource, fresh.Type)
         Assert.Equal("Made by a test", fresh.Description)
