@@ -34,6 +34,7 @@ Friend Class MessageBox
 
             dr = .ShowDialog()
         End With
+        box.Dispose()
 
         Return dr
     End Function
