@@ -135,9 +135,9 @@ Friend Class MessageBox
         Else
             lblPrompt.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         End If
-        Dim vForeColor As New System.Drawing.ColorConverter
+        Dim converter As New System.Drawing.ColorConverter
 
-        Me.lblPrompt.ForeColor = vForeColor.ConvertFrom(mColor)
+        Me.lblPrompt.ForeColor = converter.ConvertFrom(mColor)
     End Sub
 
     Friend Property Color() As String
@@ -221,20 +221,20 @@ Friend Class MessageBox
     ''' bottom (12+32=44) is lower than the label bottom (22+13=35), so the buttons go at 56.
     ''' </summary>
     Friend Sub ResizeLayout(Optional ByVal width As Integer = 0, Optional ByVal height As Integer = 0)
-        Dim pptr As Integer = Me.MessageBoxIcon.Top + MessageBoxIcon.Height
-        Dim sptr As Integer
+        Dim contentBottom As Integer = Me.MessageBoxIcon.Top + MessageBoxIcon.Height
+        Dim clientWidth As Integer
 
         ' With no image the label starts at 12, otherwise at the icon's right edge plus 12, which
         ' is 56. A label no taller than the icon is centred on it: 32\2 - 13\2 + 12 = 22.
         lblPrompt.Location = New System.Drawing.Point(CInt(IIf(MessageBoxIcon.Image Is Nothing, 0, MessageBoxIcon.Left + MessageBoxIcon.Width)) + 12, CInt(IIf(lblPrompt.Height > MessageBoxIcon.Height, 0, MessageBoxIcon.Height \ 2 - lblPrompt.Height \ 2)) + 12)
-        sptr = lblPrompt.Left + lblPrompt.Width - 12
+        clientWidth = lblPrompt.Left + lblPrompt.Width - 12
 
-        If pptr < lblPrompt.Top + lblPrompt.Height Then
-            pptr = lblPrompt.Top + lblPrompt.Height
+        If contentBottom < lblPrompt.Top + lblPrompt.Height Then
+            contentBottom = lblPrompt.Top + lblPrompt.Height
         End If
 
         btnShowHideDetail.ImageIndex = IIf(mShowDetail, 9, 8)
-        FlowLayoutPanel.Top = pptr + 12
+        FlowLayoutPanel.Top = contentBottom + 12
         btnShowHideDetail.Top = FlowLayoutPanel.Top + 3
 
         ' The checkbox goes 5 under the detail button and pushes the detail box down by its own
@@ -248,18 +248,18 @@ Friend Class MessageBox
 
         ' The form is at least as wide as the detail button, a 6 gap and the button panel:
         ' 12+75+6+243 = 336, plus 24 gives 360.
-        If sptr < btnShowHideDetail.Left + btnShowHideDetail.Width + 6 + FlowLayoutPanel.Width Then
-            sptr = btnShowHideDetail.Left + btnShowHideDetail.Width + 6 + FlowLayoutPanel.Width
+        If clientWidth < btnShowHideDetail.Left + btnShowHideDetail.Width + 6 + FlowLayoutPanel.Width Then
+            clientWidth = btnShowHideDetail.Left + btnShowHideDetail.Width + 6 + FlowLayoutPanel.Width
         End If
 
         ' Adds 24, so a width set by the label ends 12 past its right edge.
-        sptr = sptr + 24
+        clientWidth = clientWidth + 24
 
         If width <= 0 OrElse height <= 0 Then
             ' The collapsed height stops 4 below the detail box's top, which hides the box. The
             ' expanded height is its bottom plus 8. Width adds both side borders; height adds the
             ' caption and one border.
-            Me.Size = New System.Drawing.Size(sptr + SystemInformation.Border3DSize.Width * 2, CInt(IIf(mShowDetail, txtDetail.Top + txtDetail.Height + 8, txtDetail.Top + 4)) + SystemInformation.CaptionHeight + SystemInformation.Border3DSize.Height)
+            Me.Size = New System.Drawing.Size(clientWidth + SystemInformation.Border3DSize.Width * 2, CInt(IIf(mShowDetail, txtDetail.Top + txtDetail.Height + 8, txtDetail.Top + 4)) + SystemInformation.CaptionHeight + SystemInformation.Border3DSize.Height)
 
             If width <= 0 AndAlso height > 0 Then
                 ' The Bottom anchor is never removed, so from here on the detail box stretches
