@@ -79,7 +79,6 @@ Public Class UpdateDataSourceForm
         For Each pathNode In pathNodes
             tnc.Remove(pathNode)
         Next
-        pathNodes = Nothing
     End Sub
 
     ''' <summary>
@@ -144,7 +143,6 @@ Public Class UpdateDataSourceForm
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
-        Return
     End Sub
 
     Private Sub btnNewDatasource_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewDatasource.Click
@@ -155,9 +153,9 @@ Public Class UpdateDataSourceForm
             datasourceDefinition.CredentialRetrieval = RS2005.CredentialRetrievalEnum.Integrated
             datasourceDefinition.Extension = "SQL"
 
-            Dim property1 As New RS2005.Property
-            property1.Name() = "Description"
-            property1.Value() = newDatasourceFrm.Description
+            Dim descriptionProperty As New RS2005.Property
+            descriptionProperty.Name = "Description"
+            descriptionProperty.Value = newDatasourceFrm.Description
 
             Dim currentFolder As String = "/"
             If Me.tvDataSources.SelectedNode.Tag IsNot Nothing Then
@@ -165,7 +163,7 @@ Public Class UpdateDataSourceForm
             End If
             Try
                 ' The False argument stops an item of the same name from being overwritten.
-                Me.rs.CreateDataSource(newDatasourceFrm.DatasourceName, currentFolder, False, datasourceDefinition, New RS2005.Property() {property1})
+                Me.rs.CreateDataSource(newDatasourceFrm.DatasourceName, currentFolder, False, datasourceDefinition, New RS2005.Property() {descriptionProperty})
                 ' Only the selected folder is reloaded and pruned. The rest of the tree, loaded at
                 ' construction, keeps its empty folders.
                 Me.tvDataSources.SelectedNode.Nodes.Clear()
@@ -177,6 +175,5 @@ Public Class UpdateDataSourceForm
             End Try
         End If
         newDatasourceFrm.Dispose()
-        Return
     End Sub
 End Class
