@@ -307,7 +307,6 @@ Public Class MainForm
             MessageBox.Display("Report files were successfully exported to the selected location.", "Export Completed", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, "", False)
         Catch ex As Exception
             MessageBox.Display("Error exporting files to selected location.", "Export Failed", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1, ex.Message, True)
-            Return
         Finally
             Windows.Forms.Cursor.Current = Cursors.Default
         End Try
@@ -502,7 +501,7 @@ Public Class MainForm
 
 #End Region
 
-    Public ReadOnly Property [ServerName]() As String
+    Public ReadOnly Property ServerName() As String
         Get
             Return Me.m_InitialURL.Substring(Me.m_InitialURL.IndexOf("://") + 3, Me.m_InitialURL.IndexOf("/"c, Me.m_InitialURL.IndexOf("://") + 3) - Me.m_InitialURL.IndexOf("://") - 3)
         End Get
